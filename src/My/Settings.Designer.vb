@@ -1,0 +1,88 @@
+Option Strict On
+Option Explicit On
+
+
+Namespace My
+
+    <Global.System.Runtime.CompilerServices.CompilerGeneratedAttribute(), _
+     Global.System.CodeDom.Compiler.GeneratedCodeAttribute("Microsoft.VisualStudio.Editors.SettingsDesigner.SettingsSingleFileGenerator", "10.0.0.0"), _
+     Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)> _
+    Partial Friend NotInheritable Class MySettings
+        Inherits Global.System.Configuration.ApplicationSettingsBase
+
+        Private Shared defaultInstance As MySettings = CType(Global.System.Configuration.ApplicationSettingsBase.Synchronized(New MySettings), MySettings)
+
+#Region "My.Settings Auto-Save Functionality"
+#If _MyType = "WindowsForms" Then
+        Private Shared addedHandler As Boolean
+
+        Private Shared addedHandlerLockObject As New Object
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)> _
+        Private Shared Sub AutoSaveSettings(ByVal sender As Global.System.Object, ByVal e As Global.System.EventArgs)
+            If My.Application.SaveMySettingsOnExit Then
+                My.Settings.Save()
+            End If
+        End Sub
+#End If
+#End Region
+
+        Public Shared ReadOnly Property [Default]() As MySettings
+            Get
+
+#If _MyType = "WindowsForms" Then
+                If Not addedHandler Then
+                    SyncLock addedHandlerLockObject
+                        If Not addedHandler Then
+                            AddHandler My.Application.Shutdown, AddressOf AutoSaveSettings
+                            addedHandler = True
+                        End If
+                    End SyncLock
+                End If
+#End If
+                Return defaultInstance
+            End Get
+        End Property
+    End Class
+End Namespace
+
+Module PrivateProfileString
+
+    Public Declare Function WritePrivateProfileString Lib "KERNEL32.DLL" Alias "WritePrivateProfileStringA" _
+ (ByVal lpAppName As String, ByVal lpKeyName As String, ByVal lpString As String, _
+        ByVal lpFileName As String) As Integer
+
+    Public Declare Function GetPrivateProfileString Lib "KERNEL32.DLL" Alias "GetPrivateProfileStringA" _
+        (ByVal lpAppName As String, ByVal lpKeyName As String, ByVal lpDefault As String, _
+          ByVal lpReturnedString As String, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
+
+    Function GetIni(ByVal ApName As String, ByVal KeyName As String, ByVal Defaults As String, _
+        ByVal Filename As String) As String
+
+        '変数宣言
+        Dim Ret As String
+        Dim RetSize As Integer
+        Dim MSpace As String
+
+        '初期設定
+        MSpace = Space(255)
+
+        '1.ｷｰ情報 GET
+        RetSize = GetPrivateProfileString(ApName, KeyName, Defaults, MSpace, Len(MSpace), Filename)
+        Ret = Left$(MSpace, InStr(MSpace, vbNullChar) - 1)
+
+        GetIni = Ret
+    End Function
+
+    Sub PutIni(ByVal ApName As String, ByVal KeyName As String, ByVal Param As String, _
+            ByVal Filename As String)
+
+        '変数宣言
+        Dim RetOK As Integer
+
+        '1.ｷｰ情報 PUT
+        RetOK = WritePrivateProfileString(ApName, KeyName, Param, Filename)
+
+    End Sub
+
+End Module

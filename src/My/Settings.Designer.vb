@@ -46,6 +46,22 @@ Namespace My
     End Class
 End Namespace
 
+Namespace My
+
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute(), _
+     Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+     Global.System.Runtime.CompilerServices.CompilerGeneratedAttribute()> _
+    Friend Module MySettingsProperty
+
+        <Global.System.ComponentModel.Design.HelpKeywordAttribute("My.Settings")> _
+        Friend ReadOnly Property Settings() As Global.bakCopy.My.MySettings
+            Get
+                Return Global.bakCopy.My.MySettings.Default
+            End Get
+        End Property
+    End Module
+End Namespace
+
 Module PrivateProfileString
 
     Public Declare Function WritePrivateProfileString Lib "KERNEL32.DLL" Alias "WritePrivateProfileStringA" _

@@ -266,7 +266,7 @@ Public Class frmbakCopy
 
     'チェックボックス・マウスオーバーでツップチップ表示
     'ソース：VB.NETにてチェック付きリストボックスTipOver時のツールチップを表示する
-    Private Sub lstFolderFrom_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub lstFolderFrom_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstFolderFrom.MouseMove
         Dim index As Integer = Me.lstFolderFrom.IndexFromPoint(e.Location)
         If index <> -1 AndAlso index < Me.lstFolderFrom.Items.Count Then
             If Me.ToolTip1.GetToolTip(Me.lstFolderFrom) <> Me.lstFolderFrom.Items(index).ToString Then
@@ -276,7 +276,7 @@ Public Class frmbakCopy
     End Sub
 
     '選択
-    Private Sub lstFolderFrom_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub lstFolderFrom_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstFolderFrom.SelectedIndexChanged
         sbrStatus.Text = lstFolderFrom.SelectedIndices.Count & "行選択されています。[Del] 削除"
     End Sub
 
@@ -558,14 +558,14 @@ Public Class frmbakCopy
             If Directory.Exists(lstFolderFrom.Items(int).ToString()) = True Then
                 'ソース：VBA　文字列を区切ってレコードに格納する
                 Dim strCopyTo As String = txtFolderTo.Text
-                'strArr()　フォルダ名を'\'で分割した配列
+                'strArr()　フォルダ名を区切り文字で分割した配列
                 Dim strArr() As String = Nothing
 
                 ' Only the last path segment of the source is appended to the destination. For
                 ' example, "D:\Work\Docs" into "E:\Bak" goes to "E:\Bak\Docs". A source ending in
                 ' "\" yields an empty last segment and copies straight into the destination root.
                 ' Two sources with the same last folder name go to the same destination folder.
-                strArr = Split(lstFolderFrom.Items(int).ToString(), "\")
+                strArr = Split(lstFolderFrom.Items(int).ToString(), Path.DirectorySeparatorChar)
                 If strArr(UBound(strArr)) <> String.Empty Then
                     strCopyTo += "\" & strArr(UBound(strArr))
                 End If

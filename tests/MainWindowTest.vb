@@ -25,6 +25,7 @@ Public MustInherit Class MainWindowTest
         For Each timer As Timer In timers
             timer.Dispose()
         Next
+        timers.Clear()
         If frm IsNot Nothing AndAlso Not frm.IsDisposed Then frm.Close()
         Global.bakCopy.My.MyProject.Forms.frmbakCopy = Nothing
         frm = Nothing
@@ -45,14 +46,13 @@ Public MustInherit Class MainWindowTest
         Return Path.Combine(strSets, name & ".ini")
     End Function
 
-    ''' <summary>Makes a file under the work folder with this last write time, and returns its path.</summary>
-    Protected Function MakeFile(ByVal name As String, ByVal written As Date) As String
+    ''' <summary>Makes a file under the work folder with this last write time.</summary>
+    Protected Sub MakeFile(ByVal name As String, ByVal written As Date)
         Dim strFile As String = Path.Combine(strWork, name)
         Directory.CreateDirectory(Path.GetDirectoryName(strFile))
         File.WriteAllText(strFile, name)
         File.SetLastWriteTime(strFile, written)
-        Return strFile
-    End Function
+    End Sub
 
     Protected Sub Press(ByVal key As Keys)
         GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, {New KeyEventArgs(key)})

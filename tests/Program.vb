@@ -5,7 +5,7 @@ Imports NUnit.Framework.Internal
 ''' <summary>
 ''' Runs the tests on this one thread, as the program runs its forms, with no command-line
 ''' arguments for frmbakCopy_Load to take as a copy set name. Prints each failure and a closing
-''' "N passed, N failed" line; the exit code is the number of failures.
+''' "N passed, N failed" line; the exit code is the number of failures, or 1 when none passed.
 ''' </summary>
 Module Program
 

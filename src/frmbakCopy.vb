@@ -547,60 +547,69 @@ Public Class frmbakCopy
 
         strXcopyError = String.Empty
 
-        'コピー処理
-        For int = 0 To lstFolderFrom.Items.Count - 1
+        Try
+            'コピー処理
+            For int = 0 To lstFolderFrom.Items.Count - 1
 
-            If blnBreak = True Then
-                '中止指示
-                Exit For
+                If blnBreak = True Then
+                    '中止指示
+                    Exit For
+                End If
+
+                If Directory.Exists(lstFolderFrom.Items(int).ToString()) = True Then
+                    'ソース：VBA　文字列を区切ってレコードに格納する
+                    Dim strCopyTo As String = txtFolderTo.Text
+                    'strArr()　フォルダ名を区切り文字で分割した配列
+                    Dim strArr() As String = Nothing
+
+                    ' Only the last path segment of the source is appended to the destination. For
+                    ' example, "D:\Work\Docs" into "E:\Bak" goes to "E:\Bak\Docs". A source ending in
+                    ' "\" yields an empty last segment and copies straight into the destination root.
+                    ' Two sources with the same last folder name go to the same destination folder.
+                    strArr = Split(lstFolderFrom.Items(int).ToString(), Path.DirectorySeparatorChar)
+                    If strArr(UBound(strArr)) <> String.Empty Then
+                        strCopyTo += "\" & strArr(UBound(strArr))
+                    End If
+
+                    If Directory.Exists(strCopyTo) = False Then
+                        Call Directory.CreateDirectory(strCopyTo)
+                    End If
+
+                    sbrStatus.Text = "コピーしています (" & lstFolderFrom.Items(int).ToString() & ")"
+                    ' A checked row passes True, which makes CopyDirectory recurse into subfolders. An
+                    ' unchecked row passes False and copies only the files in the folder itself.
+                    If lstFolderFrom.GetItemChecked(int) Then
+                        Call CopyDirectory(lstFolderFrom.Items(int).ToString(), strCopyTo, True, copyDate)
+                    Else
+                        Call CopyDirectory(lstFolderFrom.Items(int).ToString(), strCopyTo, False, copyDate)
+                    End If
+                    Me.Refresh()
+                End If
+            Next
+
+
+            '前回処理日更新
+            lblLastCopyDate.Text = Format(Today(), "yyyy/MM/dd")
+
+            ' Today's date is stored in a named set even if some rows were skipped because their folder
+            ' was missing.
+            If cbxCopyDef.Text <> String.Empty Then
+                PrivateProfileString.PutIni(Application.ProductName, "Date", lblLastCopyDate.Text, strIniPath & cbxCopyDef.Text & ".ini")
+
+                'コピー定義を保存
+                Call saveCopyDef(cbxCopyDef.Text)
             End If
-
-            If Directory.Exists(lstFolderFrom.Items(int).ToString()) = True Then
-                'ソース：VBA　文字列を区切ってレコードに格納する
-                Dim strCopyTo As String = txtFolderTo.Text
-                'strArr()　フォルダ名を区切り文字で分割した配列
-                Dim strArr() As String = Nothing
-
-                ' Only the last path segment of the source is appended to the destination. For
-                ' example, "D:\Work\Docs" into "E:\Bak" goes to "E:\Bak\Docs". A source ending in
-                ' "\" yields an empty last segment and copies straight into the destination root.
-                ' Two sources with the same last folder name go to the same destination folder.
-                strArr = Split(lstFolderFrom.Items(int).ToString(), Path.DirectorySeparatorChar)
-                If strArr(UBound(strArr)) <> String.Empty Then
-                    strCopyTo += "\" & strArr(UBound(strArr))
-                End If
-
-                If Directory.Exists(strCopyTo) = False Then
-                    Call Directory.CreateDirectory(strCopyTo)
-                End If
-
-                sbrStatus.Text = "コピーしています (" & lstFolderFrom.Items(int).ToString() & ")"
-                ' A checked row passes True, which makes CopyDirectory recurse into subfolders. An
-                ' unchecked row passes False and copies only the files in the folder itself.
-                If lstFolderFrom.GetItemChecked(int) Then
-                    Call CopyDirectory(lstFolderFrom.Items(int).ToString(), strCopyTo, True, copyDate)
-                Else
-                    Call CopyDirectory(lstFolderFrom.Items(int).ToString(), strCopyTo, False, copyDate)
-                End If
-                Me.Refresh()
-            End If
-        Next
-
-
-        '前回処理日更新
-        lblLastCopyDate.Text = Format(Today(), "yyyy/MM/dd")
-
-        ' Today's date is stored even if some rows were skipped because their folder was missing.
-        PrivateProfileString.PutIni(Application.ProductName, "Date", lblLastCopyDate.Text, strIniPath & cbxCopyDef.Text & ".ini")
-
-        'コピー定義を保存
-        Call saveCopyDef(cbxCopyDef.Text)
+            sbrStatus.Text = "コピーが完了しました。"
+        Catch ex As Exception
+            ' A file or folder that cannot be copied, deleted or created stops the copy. The date
+            ' is not stored, and the counts so far are shown.
+            sbrStatus.Text = "コピーを中止しました (" & ex.Message & ")"
+        End Try
 
         'コピー状況を表示する
         lblCopyFile.Text = "フォルダ…作成：" & CStr(lngFolderCreated) & "/削除：" & CStr(lngFolderDeleted) & vbCrLf & _
         "ファイル…コピー(新規)：" & CStr(lngFileNewCopied) & "/コピー(上書)：" & CStr(lngFileOverwritten) & "/コピー不要：" & CStr(lngFileCopySkipped) & "/対象外：" & CStr(lngFileCopyNA) & "/削除：" & CStr(lngFileDeleted) & vbCrLf & _
         "コピー再試行回数：" & CStr(lngCopyRetryCount)
-        sbrStatus.Text = "コピーが完了しました。"
 
         Call FORM_CONTROL(True)
 

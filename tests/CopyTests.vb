@@ -36,6 +36,16 @@ Public Class CopyTests
         Dim strToday As String = Format(Today(), "yyyy/MM/dd")
         Assert.That(frm.lblLastCopyDate.Text, [Is].EqualTo(strToday))
         Assert.That(File.ReadAllText(IniFile("set1")), Does.Contain("Date=" & strToday & vbCrLf))
+
+        ' A file where a destination folder must go stops the copy; the window comes back with the counts.
+        Directory.Delete(Path.Combine(strWork, "dst/b"), True)
+        MakeFile("dst/b", datNew)
+        frm.lblLastCopyDate.Text = "2021/01/01"
+        frm.cmdCopy.PerformClick()
+        Assert.That({frm.cmdCopy.Enabled, frm.Cursor Is Cursors.Default}, [Is].All.True)
+        Assert.That(frm.sbrStatus.Text, Does.StartWith("コピーを中止しました"))
+        Assert.That(frm.lblCopyFile.Text, Does.StartWith("フォルダ…作成：0/削除：0" & vbCrLf & "ファイル…コピー(新規)：0/コピー(上書)：0/コピー不要：4"))
+        Assert.That(frm.lblLastCopyDate.Text, [Is].EqualTo("2021/01/01"))
     End Sub
 
     <Test>

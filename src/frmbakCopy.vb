@@ -699,7 +699,7 @@ Public Class frmbakCopy
         Me.Refresh()
     End Sub
 
-    Private Sub CopyDirectory(ByVal sourceDirName As String, ByVal destDirName As String, ByVal topDirOnly As Boolean, ByVal copyDate As Date)
+    Private Sub CopyDirectory(ByVal sourceDirName As String, ByVal destDirName As String, ByVal copySubDirs As Boolean, ByVal copyDate As Date)
         '宛先フォルダが存在しない場合作成
         If Directory.Exists(destDirName) = False Then
             Directory.CreateDirectory(destDirName)
@@ -757,13 +757,13 @@ Public Class frmbakCopy
         Call DeleteNotExistFiles(sourceDirName, destDirName)
 
         '再帰呼び出しを使用してコピーする
-        If topDirOnly = True Then
+        If copySubDirs = True Then
             Dim dirNames As String() = Directory.GetDirectories(sourceDirName)
             Dim dirName As String
             For Each dirName In dirNames
                 ' The child destination is the parent destination plus the source child's folder
                 ' name, which mirrors the source tree.
-                Call CopyDirectory(dirName, destDirName & Path.GetFileName(dirName), topDirOnly, copyDate)
+                Call CopyDirectory(dirName, destDirName & Path.GetFileName(dirName), copySubDirs, copyDate)
                 Me.Refresh()
             Next dirName
         End If

@@ -210,14 +210,14 @@ Public Class frmbakCopy
         Dim strFolderTo As String = String.Empty
         Dim strDate As String
         Dim strChkBox As String
-        Dim blnConverted As Boolean = False
+        Dim blnNotConverted As Boolean = False
 
         '画面クリア
         lstFolderFrom.Items.Clear()
 
         'コピー定義読込み ファイル単位：ver2or3　条件：VER3CONVERTEDキーが1でない場合
         If PrivateProfileString.GetIni(Application.ProductName, "VER3CONVERTED", String.Empty, strIniPath & cbxCopyDef.Text & ".ini") <> "1" Then
-            blnConverted = True
+            blnNotConverted = True
         End If
 
         'コピー元
@@ -230,13 +230,13 @@ Public Class frmbakCopy
                 'チェックボックスの初期値は、チェックされているか
                 strChkBox = PrivateProfileString.GetIni(Application.ProductName, "FolderFromChecked_" & int, String.Empty, strIniPath & cbxCopyDef.Text & ".ini")
                 If strChkBox = "1" Then
-                    If blnConverted Then
+                    If blnNotConverted Then
                         lstFolderFrom.Items.Add(strFolderFrom, False)
                     Else
                         lstFolderFrom.Items.Add(strFolderFrom, True)
                     End If
                 Else
-                    If blnConverted Then
+                    If blnNotConverted Then
                         lstFolderFrom.Items.Add(strFolderFrom, True)
                     Else
                         lstFolderFrom.Items.Add(strFolderFrom, False)
@@ -775,10 +775,10 @@ Public Class frmbakCopy
     ''' lngCopyRetryCount. There is no retry limit, and an exception from File.Copy leaves the loop
     ''' and this method.
     ''' </summary>
-    Private Sub copyFile(ByVal f As String, ByVal destFileName As String)
+    Private Sub copyFile(ByVal sourceFileName As String, ByVal destFileName As String)
         'ソース：外付けHDDにCopyFile()が失敗する質問
         Do While True
-            File.Copy(f, destFileName, True)
+            File.Copy(sourceFileName, destFileName, True)
             If File.Exists(destFileName) = True Then
                 'ファイルが存在する場合、ファイルコピー成功
                 Exit Do
